@@ -1,0 +1,56 @@
+using System.Windows.Forms;
+
+public sealed partial class FlagSelectionForm : System.Windows.Forms.Form
+{
+	private System.Windows.Forms.Label label1;
+	private System.Windows.Forms.Label label2;
+	private System.Windows.Forms.Button button1;
+	private System.Windows.Forms.Button button2;
+	public System.Windows.Forms.CheckedListBox firstFlags;
+	public System.Windows.Forms.CheckedListBox secondFlags;
+
+	private System.ComponentModel.IContainer components = null;
+
+	public FlagSelectionForm()
+	{
+		//
+		// Required for Windows Form Designer support
+		//
+		InitializeForm();
+
+		// Each item pairs a label with a bit value, and the last argument sets the initial tick.
+		// The first four flags start ticked and the rest start unticked. The lists are separate,
+		// so 0x200 appearing in both lists is read per list.
+		firstFlags.Items.Add(new FlagItem(StringTable.GetString(2107971668),0x1),true);
+		firstFlags.Items.Add(new FlagItem(StringTable.GetString(2107971709),0x2),true);
+		firstFlags.Items.Add(new FlagItem(StringTable.GetString(2107971740),0x4),true);
+		firstFlags.Items.Add(new FlagItem(StringTable.GetString(2107971775),0x20),true);
+		firstFlags.Items.Add(new FlagItem(StringTable.GetString(2107971800),0x200),false);
+		firstFlags.Items.Add(new FlagItem(StringTable.GetString(2107971828),0x400),false);
+        firstFlags.Items.Add(new FlagItem(StringTable.GetString(2107971858), 0x80), false);
+        firstFlags.Items.Add(new FlagItem(StringTable.GetString(2107971872), 0x400000), false);
+        firstFlags.Items.Add(new FlagItem(StringTable.GetString(2107971919), 0x1000), false);
+        firstFlags.Items.Add(new FlagItem(StringTable.GetString(2107971927), 0x800000), false);
+
+		// Only the first item of this list starts ticked.
+		secondFlags.Items.Add(new FlagItem(StringTable.GetString(2107971964),0x100),true);
+		secondFlags.Items.Add(new FlagItem(StringTable.GetString(2107971978),0x200),false);
+		secondFlags.Items.Add(new FlagItem(StringTable.GetString(2107971992),0x2000),false);
+		secondFlags.Items.Add(new FlagItem(StringTable.GetString(2107972004),0x4000),false);
+	}
+
+	/// <summary>
+	/// Clean up any resources being used.
+	/// </summary>
+	protected override void Dispose( bool disposing )
+	{
+		if( disposing )
+		{
+			if(components != null)
+			{
+				components.Dispose();
+			}
+		}
+		base.Dispose( disposing );
+	}
+}
