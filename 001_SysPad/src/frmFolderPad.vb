@@ -176,7 +176,9 @@ Public Class frmFolderPad
     End Sub
 
     Private Sub frmFolderPad_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' These bindings copy size and position into the settings object as they change.
+        ' These bindings copy size and position into the settings object as they change. The
+        ' default size "0, 0" would give the window no room, so the designed size stands in for it.
+        If My.Settings.foldersize.IsEmpty Then My.Settings.foldersize = Me.Size
         Me.DataBindings.Add("Size", My.Settings, "foldersize", True, DataSourceUpdateMode.OnPropertyChanged)
         Me.DataBindings.Add("Location", My.Settings, "folderlocation", True, DataSourceUpdateMode.OnPropertyChanged)
         ' This creates the file on first run so that readFile can open it. The fields are still

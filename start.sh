@@ -1,0 +1,21 @@
+#!/usr/bin/env bash
+# Starts one of the two programs under Mono: ./start.sh syspad
+# Without a DISPLAY it starts Xvfb on :99 first, and for SysPad Debian's trayer as the tray.
+set -e
+cd "$(dirname "$0")"
+case "${1:-}" in
+  syspad) project=001_SysPad/src/SysPad.vbproj; exe=001_SysPad/src/bin/Debug/net48/SysPad.exe ;;
+  *) echo "usage: ./start.sh syspad" >&2; exit 2 ;;
+esac
+[ -f "$exe" ] || dotnet build "$project" -nologo -v q
+if [ -z "${DISPLAY:-}" ]; then
+  export DISPLAY=:99
+  Xvfb :99 -screen 0 1024x768x24 >/dev/null 2>&1 &
+  sleep 1
+fi
+if [ "$1" = syspad ]; then
+  pgrep -x trayer >/dev/null || { trayer --edge bottom --align right --widthtype pixel --width 100 --heighttype pixel --height 24 & sleep 1; }
+  # Windows always has the Run key that the Settings dialog opens; Mono's registry is given it here.
+  mkdir -p "$HOME/.mono/registry/CurrentUser/software/microsoft/windows/currentversion/run"
+fi
+MONO_IOMAP=all exec mono "$exe"
