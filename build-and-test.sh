@@ -11,10 +11,10 @@ for project in 001_SysPad/tests/SysPad.Tests.vbproj; do
     echo "FAIL build of $project"; failed=$((failed + 1)); continue
   fi
   # Settings, registry and pads of the test run live in a home of their own, with the Run key
-  # that Windows always has.
+  # that Windows always has; the stand-ins of stubs/ record their calls there.
   home=$(mktemp -d)
   mkdir -p "$home/.mono/registry/CurrentUser/software/microsoft/windows/currentversion/run"
-  out=$(HOME=$home MONO_IOMAP=all xvfb-run -a mono "$(dirname "$project")/bin/Debug/net48/$name.exe" 2>&1)
+  out=$(HOME=$home MONO_IOMAP=all PATH="$PWD/stubs/bin:$PATH" SYSPAD_STUBS_LOG="$home/stubs.log" xvfb-run -a mono "$(dirname "$project")/bin/Debug/net48/$name.exe" 2>&1)
   echo "$out" | grep -v '^  at '
   summary=$(echo "$out" | grep -E '^[0-9]+ passed, [0-9]+ failed$' | tail -n 1)
   if [ -z "$summary" ]; then

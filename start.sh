@@ -14,8 +14,10 @@ if [ -z "${DISPLAY:-}" ]; then
   sleep 1
 fi
 if [ "$1" = syspad ]; then
-  pgrep -x trayer >/dev/null || { trayer --edge bottom --align right --widthtype pixel --width 100 --heighttype pixel --height 24 & sleep 1; }
+  pgrep -r R,S,D -x trayer >/dev/null || { trayer --edge bottom --align right --widthtype pixel --width 100 --heighttype pixel --height 24 & sleep 1; }
   # Windows always has the Run key that the Settings dialog opens; Mono's registry is given it here.
   mkdir -p "$HOME/.mono/registry/CurrentUser/software/microsoft/windows/currentversion/run"
+  # The Windows programs that SysPad starts are the stand-ins of stubs/ (see stubs/bin/windows-stand-in).
+  export PATH="$PWD/stubs/bin:$PATH"
 fi
 MONO_IOMAP=all exec mono "$exe"

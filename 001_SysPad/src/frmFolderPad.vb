@@ -109,8 +109,10 @@ Public Class frmFolderPad
             End If
             str = InputBox("Choose a new Tag for: " & folderList.Items(folderList.SelectedIndex).ToString, "Path Title Renaming", folderList.Items(folderList.SelectedIndex).ToString)
             If str <> vbNullString Then
-                folderList.Items.Insert(folderList.SelectedIndex, str)
-                folderList.Items.RemoveAt(folderList.SelectedIndex)
+                ' The index is kept, since not every list moves its selection on an insert.
+                Dim index As Integer = folderList.SelectedIndex
+                folderList.Items.Insert(index, str)
+                folderList.Items.RemoveAt(index + 1)
 
                 populateVar()
             End If

@@ -81,15 +81,18 @@ Partial Class frmTrayPad
         '
         'tabPage1
         '
+        Me.tabPage1.BackColor = My.MySettings.Default.bgcolor
         Me.tabPage1.Controls.Add(Me.txtPad1)
+        Me.tabPage1.Font = My.MySettings.Default.fonttype
+        Me.tabPage1.ForeColor = My.MySettings.Default.fontcolor
         Me.tabPage1.Name = "tabPage1"
         Me.tabPage1.TabHeaderContextMenuStrip = Me.tabMenu
         '
         'txtPad1
         '
-        Me.txtPad1.DataBindings.Add(New System.Windows.Forms.Binding("Font", My.MySettings.Default, "fonttype", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
-        Me.txtPad1.DataBindings.Add(New System.Windows.Forms.Binding("ForeColor", My.MySettings.Default, "fontcolor", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
-        Me.txtPad1.DataBindings.Add(New System.Windows.Forms.Binding("BackColor", My.MySettings.Default, "bgcolor", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
+        Me.txtPad1.DataBindings.Add(New System.Windows.Forms.Binding("Font", Me.tabPage1, "Font"))
+        Me.txtPad1.DataBindings.Add(New System.Windows.Forms.Binding("ForeColor", Me.tabPage1, "ForeColor"))
+        Me.txtPad1.DataBindings.Add(New System.Windows.Forms.Binding("BackColor", Me.tabPage1, "BackColor"))
         Me.txtPad1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtPad1.Multiline = True
         Me.txtPad1.Name = "txtPad1"
@@ -97,15 +100,18 @@ Partial Class frmTrayPad
         '
         'tabPage2
         '
+        Me.tabPage2.BackColor = My.MySettings.Default.bgcolor
         Me.tabPage2.Controls.Add(Me.txtPad2)
+        Me.tabPage2.Font = My.MySettings.Default.fonttype
+        Me.tabPage2.ForeColor = My.MySettings.Default.fontcolor
         Me.tabPage2.Name = "tabPage2"
         Me.tabPage2.TabHeaderContextMenuStrip = Me.tabMenu
         '
         'txtPad2
         '
-        Me.txtPad2.DataBindings.Add(New System.Windows.Forms.Binding("Font", My.MySettings.Default, "fonttype", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
-        Me.txtPad2.DataBindings.Add(New System.Windows.Forms.Binding("ForeColor", My.MySettings.Default, "fontcolor", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
-        Me.txtPad2.DataBindings.Add(New System.Windows.Forms.Binding("BackColor", My.MySettings.Default, "bgcolor", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
+        Me.txtPad2.DataBindings.Add(New System.Windows.Forms.Binding("Font", Me.tabPage2, "Font"))
+        Me.txtPad2.DataBindings.Add(New System.Windows.Forms.Binding("ForeColor", Me.tabPage2, "ForeColor"))
+        Me.txtPad2.DataBindings.Add(New System.Windows.Forms.Binding("BackColor", Me.tabPage2, "BackColor"))
         Me.txtPad2.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtPad2.Multiline = True
         Me.txtPad2.Name = "txtPad2"
@@ -113,15 +119,18 @@ Partial Class frmTrayPad
         '
         'tabPage3
         '
+        Me.tabPage3.BackColor = My.MySettings.Default.bgcolor
         Me.tabPage3.Controls.Add(Me.txtPad3)
+        Me.tabPage3.Font = My.MySettings.Default.fonttype
+        Me.tabPage3.ForeColor = My.MySettings.Default.fontcolor
         Me.tabPage3.Name = "tabPage3"
         Me.tabPage3.TabHeaderContextMenuStrip = Me.tabMenu
         '
         'txtPad3
         '
-        Me.txtPad3.DataBindings.Add(New System.Windows.Forms.Binding("Font", My.MySettings.Default, "fonttype", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
-        Me.txtPad3.DataBindings.Add(New System.Windows.Forms.Binding("ForeColor", My.MySettings.Default, "fontcolor", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
-        Me.txtPad3.DataBindings.Add(New System.Windows.Forms.Binding("BackColor", My.MySettings.Default, "bgcolor", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
+        Me.txtPad3.DataBindings.Add(New System.Windows.Forms.Binding("Font", Me.tabPage3, "Font"))
+        Me.txtPad3.DataBindings.Add(New System.Windows.Forms.Binding("ForeColor", Me.tabPage3, "ForeColor"))
+        Me.txtPad3.DataBindings.Add(New System.Windows.Forms.Binding("BackColor", Me.tabPage3, "BackColor"))
         Me.txtPad3.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtPad3.Multiline = True
         Me.txtPad3.Name = "txtPad3"
@@ -129,15 +138,18 @@ Partial Class frmTrayPad
         '
         'tabPage4
         '
+        Me.tabPage4.BackColor = My.MySettings.Default.bgcolor
         Me.tabPage4.Controls.Add(Me.txtPad4)
+        Me.tabPage4.Font = My.MySettings.Default.fonttype
+        Me.tabPage4.ForeColor = My.MySettings.Default.fontcolor
         Me.tabPage4.Name = "tabPage4"
         Me.tabPage4.TabHeaderContextMenuStrip = Me.tabMenu
         '
         'txtPad4
         '
-        Me.txtPad4.DataBindings.Add(New System.Windows.Forms.Binding("Font", My.MySettings.Default, "fonttype", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
-        Me.txtPad4.DataBindings.Add(New System.Windows.Forms.Binding("ForeColor", My.MySettings.Default, "fontcolor", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
-        Me.txtPad4.DataBindings.Add(New System.Windows.Forms.Binding("BackColor", My.MySettings.Default, "bgcolor", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
+        Me.txtPad4.DataBindings.Add(New System.Windows.Forms.Binding("Font", Me.tabPage4, "Font"))
+        Me.txtPad4.DataBindings.Add(New System.Windows.Forms.Binding("ForeColor", Me.tabPage4, "ForeColor"))
+        Me.txtPad4.DataBindings.Add(New System.Windows.Forms.Binding("BackColor", Me.tabPage4, "BackColor"))
         Me.txtPad4.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtPad4.Multiline = True
         Me.txtPad4.Name = "txtPad4"
@@ -145,15 +157,18 @@ Partial Class frmTrayPad
         '
         'tabPage5
         '
+        Me.tabPage5.BackColor = My.MySettings.Default.bgcolor
         Me.tabPage5.Controls.Add(Me.txtPad5)
+        Me.tabPage5.Font = My.MySettings.Default.fonttype
+        Me.tabPage5.ForeColor = My.MySettings.Default.fontcolor
         Me.tabPage5.Name = "tabPage5"
         Me.tabPage5.TabHeaderContextMenuStrip = Me.tabMenu
         '
         'txtPad5
         '
-        Me.txtPad5.DataBindings.Add(New System.Windows.Forms.Binding("Font", My.MySettings.Default, "fonttype", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
-        Me.txtPad5.DataBindings.Add(New System.Windows.Forms.Binding("ForeColor", My.MySettings.Default, "fontcolor", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
-        Me.txtPad5.DataBindings.Add(New System.Windows.Forms.Binding("BackColor", My.MySettings.Default, "bgcolor", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
+        Me.txtPad5.DataBindings.Add(New System.Windows.Forms.Binding("Font", Me.tabPage5, "Font"))
+        Me.txtPad5.DataBindings.Add(New System.Windows.Forms.Binding("ForeColor", Me.tabPage5, "ForeColor"))
+        Me.txtPad5.DataBindings.Add(New System.Windows.Forms.Binding("BackColor", Me.tabPage5, "BackColor"))
         Me.txtPad5.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtPad5.Multiline = True
         Me.txtPad5.Name = "txtPad5"

@@ -12,7 +12,7 @@ Public Module TestRunner
         For Each testClass As Type In GetType(TestRunner).Assembly.GetTypes()
             If Not testClass.IsPublic OrElse Not testClass.Name.EndsWith("Tests") Then Continue For
             For Each test As MethodInfo In testClass.GetMethods(BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.DeclaredOnly)
-                If args.Length > 0 AndAlso Not test.Name.Contains(args(0)) Then Continue For
+                If args.Length > 0 AndAlso Not (testClass.Name & "." & test.Name).Contains(args(0)) Then Continue For
                 Try
                     test.Invoke(Activator.CreateInstance(testClass), Nothing)
                     passed += 1
@@ -28,41 +28,76 @@ Public Module TestRunner
         Environment.Exit(If(failed = 0, 0, 1))
     End Sub
 
+    ''' <summary>Points savePath, where the program keeps its files, at a new temporary folder.</summary>
+    Public Sub UseTemporarySavePath()
+        savePath = Path.Combine(Path.GetTempPath(), "syspad-tests-" & Guid.NewGuid().ToString("N")) & "/"
+        Directory.CreateDirectory(savePath)
+    End Sub
+
     Public Sub Check(ByVal condition As Boolean, ByVal what As String)
         If Not condition Then Throw New Exception("expected: " & what)
     End Sub
 
     Public Sub CheckEqual(ByVal expected As Object, ByVal actual As Object)
-        If Not Object.Equals(expected, actual) Then Throw New Exception("expected <" & CStr(expected) & "> but was <" & CStr(actual) & ">")
+        If Not Object.Equals(expected, actual) Then Throw New Exception(String.Format("expected <{0}> but was <{1}>", expected, actual))
+    End Sub
+
+    Private ReadOnly answers As New Queue(Of String())
+    Private ReadOnly answered As New List(Of Form)
+    Private WithEvents answerTimer As New Timer With {.Interval = 100}
+
+    ''' <summary>The caption of the dialog answered last.</summary>
+    Public AnsweredDialog As String
+
+    ''' <summary>
+    ''' Queues the answer to the next modal dialog (a dialog of the program, an InputBox, a
+    ''' MessageBox, a file or folder dialog), given as a user gives it: the texts go into its text
+    ''' boxes in order, then the button whose caption is buttonText is clicked.
+    ''' </summary>
+    Public Sub AnswerNextDialog(ByVal buttonText As String, ByVal ParamArray texts() As String)
+        AnsweredDialog = Nothing
+        answers.Enqueue(New String() {buttonText}.Concat(texts).ToArray())
+        answerTimer.Start()
+    End Sub
+
+    Private Sub answerTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles answerTimer.Tick
+        Dim dialog As Form = Nothing
+        ' A dialog that closed may be shown again (a folder dialog keeps its form).
+        answered.RemoveAll(Function(closed) Not closed.Visible)
+        For Each open As Form In Application.OpenForms
+            If open.Modal AndAlso open.Visible AndAlso Not answered.Contains(open) Then dialog = open
+        Next
+        If dialog Is Nothing Then Return
+        answered.Add(dialog)
+        AnsweredDialog = dialog.Text
+        Dim answer() As String = answers.Dequeue()
+        If answers.Count = 0 Then answerTimer.Stop() : answered.Clear()
+        Dim textIndex As Integer = 1
+        For Each c As Control In AllControls(dialog)
+            If TypeOf c Is TextBox AndAlso textIndex < answer.Length Then c.Text = answer(textIndex) : textIndex += 1
+        Next
+        For Each c As Control In AllControls(dialog)
+            If TypeOf c Is Button AndAlso c.Text.Replace("&", "") = answer(0) Then DirectCast(c, Button).PerformClick() : Exit For
+        Next
+    End Sub
+
+    ''' <summary>Raises a control's event as Windows Forms does, through its protected On... method.</summary>
+    Public Sub Raise(ByVal target As Control, ByVal onMethod As String, ByVal e As EventArgs)
+        target.GetType().GetMethod(onMethod, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, New Type() {e.GetType()}, Nothing).Invoke(target, New Object() {e})
     End Sub
 
     ''' <summary>
-    ''' Answers the next modal dialog (an InputBox or a MessageBox) the way a user would: the text
-    ''' goes into its first text box, and the button whose caption holds buttonText is clicked.
+    ''' Waits up to five seconds for the stand-ins in stubs/ to record the call, as its line in
+    ''' $SYSPAD_STUBS_LOG: the program's name, then each argument in brackets.
     ''' </summary>
-    Public Sub AnswerNextDialog(ByVal text As String, ByVal buttonText As String)
-        AnsweredDialog = Nothing
-        Dim timer As New Timer With {.Interval = 100}
-        AddHandler timer.Tick, Sub()
-                                   Dim dialog As Form = Nothing
-                                   For Each open As Form In Application.OpenForms
-                                       If open.Modal AndAlso open.Visible Then dialog = open
-                                   Next
-                                   If dialog Is Nothing Then Return
-                                   timer.Stop()
-                                   AnsweredDialog = dialog.Text
-                                   For Each c As Control In AllControls(dialog)
-                                       If text IsNot Nothing AndAlso TypeOf c Is TextBox Then c.Text = text : text = Nothing
-                                   Next
-                                   For Each c As Control In AllControls(dialog)
-                                       If TypeOf c Is Button AndAlso c.Text.Replace("&", "").Contains(buttonText) Then DirectCast(c, Button).PerformClick() : Exit For
-                                   Next
-                               End Sub
-        timer.Start()
+    Public Sub CheckStandInCalled(ByVal line As String)
+        Dim log As String = Environment.GetEnvironmentVariable("SYSPAD_STUBS_LOG")
+        For i = 1 To 50
+            If File.Exists(log) AndAlso File.ReadAllLines(log).Contains(line) Then Return
+            Threading.Thread.Sleep(100)
+        Next
+        Throw New Exception("expected the stand-in call: " & line)
     End Sub
-
-    ''' <summary>The caption of the dialog that AnswerNextDialog answered last.</summary>
-    Public AnsweredDialog As String
 
     Private Function AllControls(ByVal parent As Control) As List(Of Control)
         Dim found As New List(Of Control)

@@ -3,8 +3,7 @@ Imports System.Reflection
 Public Class TrayPadTests
 
     Public Sub New()
-        savePath = Path.Combine(Path.GetTempPath(), "syspad-tests-" & Guid.NewGuid().ToString("N")) & "/"
-        Directory.CreateDirectory(savePath)
+        UseTemporarySavePath()
     End Sub
 
     Private Shared Sub TrayClick(ByVal tray As frmSysTray, ByVal button As MouseButtons)
@@ -64,10 +63,10 @@ Public Class TrayPadTests
         Dim pad As New frmTrayPad
         pad.Show()
         pad.padTabs.SelectedTab = pad.tabPage3
-        AnswerNextDialog("Notes", "OK")
+        AnswerNextDialog("OK", "Notes")
         pad.mnuRenameTab.PerformClick()
         CheckEqual("Notes", pad.tabPage3.Text)
-        AnswerNextDialog("", "OK")
+        AnswerNextDialog("OK", "")
         pad.mnuRenameTab.PerformClick()
         CheckEqual("Notes", pad.tabPage3.Text)
         pad.Dispose()
@@ -94,7 +93,7 @@ Public Class TrayPadTests
     Public Sub SettingsItemOpensSettings()
         Dim pad As New frmTrayPad
         pad.Show()
-        AnswerNextDialog(Nothing, "OK")
+        AnswerNextDialog("OK")
         pad.mnuSettings.PerformClick()
         CheckEqual("Settings", AnsweredDialog)
     End Sub
