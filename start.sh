@@ -1,11 +1,12 @@
 #!/usr/bin/env bash
-# Starts one of the two programs under Mono: ./start.sh syspad
+# Starts one of the two programs under Mono: ./start.sh syspad, or ./start.sh editor
 # Without a DISPLAY it starts Xvfb on :99 first, and for SysPad Debian's trayer as the tray.
 set -e
 cd "$(dirname "$0")"
 case "${1:-}" in
   syspad) project=001_SysPad/src/SysPad.vbproj; exe=001_SysPad/src/bin/Debug/net48/SysPad.exe ;;
-  *) echo "usage: ./start.sh syspad" >&2; exit 2 ;;
+  editor) project=002_part/src/Editor.csproj; exe=002_part/src/bin/Debug/net48/Editor.exe ;;
+  *) echo "usage: ./start.sh syspad|editor" >&2; exit 2 ;;
 esac
 [ -f "$exe" ] || dotnet build "$project" -nologo -v q
 if [ -z "${DISPLAY:-}" ]; then

@@ -10,6 +10,8 @@ public sealed partial class FlagSelectionForm : System.Windows.Forms.Form
 	public System.Windows.Forms.CheckedListBox secondFlags;
 
 	private System.ComponentModel.IContainer components = null;
+	private bool[] firstDefaults;
+	private bool[] secondDefaults;
 
 	public FlagSelectionForm()
 	{
@@ -37,6 +39,48 @@ public sealed partial class FlagSelectionForm : System.Windows.Forms.Form
 		secondFlags.Items.Add(new FlagItem(StringTable.GetString(2107971978),0x200),false);
 		secondFlags.Items.Add(new FlagItem(StringTable.GetString(2107971992),0x2000),false);
 		secondFlags.Items.Add(new FlagItem(StringTable.GetString(2107972004),0x4000),false);
+
+		firstDefaults = checkedStates(firstFlags);
+		secondDefaults = checkedStates(secondFlags);
+	}
+
+	private static bool[] checkedStates(CheckedListBox list)
+	{
+		bool[] states = new bool[list.Items.Count];
+		for (int i = 0; i < states.Length; i++)
+			states[i] = list.GetItemChecked(i);
+		return states;
+	}
+
+	/// <summary>
+	/// Puts back the ticks that the constructor sets. It is also the Defaults button's handler.
+	/// </summary>
+	public void InitFlags(object sender, System.EventArgs e)
+	{
+		for (int i = 0; i < firstDefaults.Length; i++)
+			firstFlags.SetItemChecked(i, firstDefaults[i]);
+		for (int i = 0; i < secondDefaults.Length; i++)
+			secondFlags.SetItemChecked(i, secondDefaults[i]);
+	}
+
+	private void flags_ItemCheck(object sender, ItemCheckEventArgs e)
+	{
+		MainForm2 owner = Owner as MainForm2;
+		if (owner != null)
+			owner.OnFieldChanged(sender, e);
+	}
+
+	private void button2_Click(object sender, System.EventArgs e)
+	{
+		Hide();
+	}
+
+	protected override void OnClosing(System.ComponentModel.CancelEventArgs e)
+	{
+		// MainForm2 shows and hides its one instance, so closing only hides it.
+		e.Cancel = true;
+		Hide();
+		base.OnClosing(e);
 	}
 
 	/// <summary>

@@ -22,4 +22,27 @@ public sealed partial class LogForm : System.Windows.Forms.Form
 		Hide();
 		base.OnClosing (e);
 	}
+
+	/// <summary>Both buttons wait while the compiler runs.</summary>
+	public void BeginBuild()
+	{
+		button1.Enabled = false;
+		button2.Enabled = false;
+	}
+
+	public void EndBuild()
+	{
+		button1.Enabled = true;
+		button2.Enabled = true;
+	}
+
+	private void button1_Click(object sender, System.EventArgs e)
+	{
+		Hide();
+	}
+
+	private void button2_Click(object sender, System.EventArgs e)
+	{
+		Clipboard.SetText(outputBox.Text);
+	}
 }

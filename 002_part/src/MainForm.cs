@@ -22,4 +22,16 @@ public sealed partial class MainForm : System.Windows.Forms.Form
 		//
 		InitializeForm();
 	}
+
+	private void OK_Click(object sender, System.EventArgs e)
+	{
+		if (IE.Checked)
+			options = CaseMode.Upper;
+		else if (MS.Checked)
+			options = CaseMode.Lower;
+		else if (Netscape.Checked)
+			options = CaseMode.Words;
+		else if (Custom.Checked)
+			options = CaseMode.FirstLetter;
+	}
 }
