@@ -68,7 +68,10 @@ Public Class frmSettings
 
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         My.Settings.Save()
-        ' Dispose closes the form, so settings are saved first.
+        ' Dispose ends the form, so settings are saved first. Under Mono a dialog disposed inside
+        ' its own ShowDialog leaves the program's other forms disabled, so it is closed first, as
+        ' Windows ends it.
+        Me.Close()
         Me.Dispose()
     End Sub
 

@@ -90,12 +90,15 @@ Public Class TrayPadTests
         CheckEqual(5, pad.padTabs.TabPages.Count)
     End Sub
 
-    Public Sub SettingsItemOpensSettings()
-        Dim pad As New frmTrayPad
-        pad.Show()
+    Public Sub SettingsItemOpensSettingsAndItsOKLeavesThePadsTakingInput()
+        TrayPad.Show()
+        FolderPad.Show()
         AnswerNextDialog("OK")
-        pad.mnuSettings.PerformClick()
+        TrayPad.mnuSettings.PerformClick()
         CheckEqual("Settings", AnsweredDialog)
+        Check(TrayPad.Enabled AndAlso FolderPad.Enabled, "TrayPad and FolderPad enabled after Settings' OK")
+        TrayPad.Hide()
+        FolderPad.Hide()
     End Sub
 
 End Class
