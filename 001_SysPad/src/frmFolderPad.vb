@@ -305,9 +305,9 @@ Public Class frmFolderPad
         pathList.Items.RemoveAt(selecteditem)
         uncList.Items.RemoveAt(selecteditem)
         ' The indexes are saved here because populateVar reloads the lists and drops the
-        ' selection. They are set back afterwards.
-        selecteditem = folderList.SelectedIndex
-        pathselected = pathList.SelectedIndex
+        ' selection. They are set back afterwards. The moved entry now stands at selecteditem; that
+        ' index is kept, since not every list moves its selection on an insert or a removal.
+        pathselected = selecteditem
         uncselected = uncList.SelectedIndex
 
         buttonCheck()
@@ -344,8 +344,8 @@ Public Class frmFolderPad
         uncList.Items.Insert(selecteditem - 1, uncitem)
         uncList.Items.RemoveAt(selecteditem + 1)
 
-        selecteditem = folderList.SelectedIndex
-        pathselected = pathList.SelectedIndex
+        ' As in btnUp, the moved entry now stands at selecteditem.
+        pathselected = selecteditem
         uncselected = uncList.SelectedIndex
 
         buttonCheck()

@@ -54,25 +54,31 @@ Public Class FolderPadTests
 
     Public Sub EditsAndMovesKeepTheListsInStepAcrossRestart()
         Dim folderPad As frmFolderPad = Opened("A|B|C", "/a|/b|/c", "ua|ub|uc")
+        ' The moved entry stays selected, so each press moves it on.
         folderPad.folderList.SelectedIndex = 2
         folderPad.btnUp.PerformClick()
-        CheckEqual("A=/a=ua;C=/c=uc;B=/b=ub", Entries(folderPad))
-        folderPad.folderList.SelectedIndex = 0
-        folderPad.btnDown.PerformClick()
+        folderPad.btnUp.PerformClick()
         CheckEqual("C=/c=uc;A=/a=ua;B=/b=ub", Entries(folderPad))
+        CheckEqual("C|A|B /c|/a|/b uc|ua|ub", String.Join(" ", File.ReadAllLines(savePath & "padfolder.txt")))
+        Check(Not folderPad.btnUp.Enabled, "Up disabled on the first entry")
+        folderPad.btnDown.PerformClick()
+        folderPad.btnDown.PerformClick()
+        CheckEqual("A=/a=ua;B=/b=ub;C=/c=uc", Entries(folderPad))
+        CheckEqual("A|B|C /a|/b|/c ua|ub|uc", String.Join(" ", File.ReadAllLines(savePath & "padfolder.txt")))
+        Check(Not folderPad.btnDown.Enabled, "Down disabled on the last entry")
         folderPad.folderList.SelectedIndex = 1
         AnswerNextDialog("OK", "Alpha")
         folderPad.mnuRename.PerformClick()
         folderPad.folderList.SelectedIndex = 1
         AnswerNextDialog("OK", folder1)
         folderPad.mnuPath.PerformClick()
-        CheckEqual("C=/c=uc;Alpha=" & folder1 & "=" & folder1 & ";B=/b=ub", Entries(folderPad))
+        CheckEqual("A=/a=ua;Alpha=" & folder1 & "=" & folder1 & ";C=/c=uc", Entries(folderPad))
         folderPad.folderList.SelectedIndex = 0
         AnswerNextDialog("Yes")
         folderPad.mnuRemove.PerformClick()
         CheckEqual("Removing Entry", AnsweredDialog)
-        CheckEqual("Alpha=" & folder1 & "=" & folder1 & ";B=/b=ub", Entries(folderPad))
-        CheckEqual("Alpha=" & folder1 & "=" & folder1 & ";B=/b=ub", Entries(Opened()))
+        CheckEqual("Alpha=" & folder1 & "=" & folder1 & ";C=/c=uc", Entries(folderPad))
+        CheckEqual("Alpha=" & folder1 & "=" & folder1 & ";C=/c=uc", Entries(Opened()))
     End Sub
 
     Public Sub OpeningAnEntryHandsItsPathToExplorer()
