@@ -31,9 +31,10 @@ Public Class cTabControl
     <System.Runtime.InteropServices.StructLayout(LayoutKind.Sequential)> _
     Private Structure NMHDR
 
-        Public HWND As Integer
+        ' The handle and the id are pointer-sized, so code sits at offset 16 in a 64-bit process.
+        Public HWND As IntPtr
 
-        Public idFrom As Integer
+        Public idFrom As IntPtr
 
         Public code As Integer
 
@@ -82,10 +83,11 @@ Public Class cTabControl
             ' TCN_FIRST is -550, so this code is -552. Returning a nonzero result for it keeps the
             ' current tab selected.
             If hdr.code = TCN_SELCHANGING Then
-                ' HotTab is the header under the mouse at its last move. When it is Nothing, the
+                ' HotTab is the header under the mouse at its last move, the target only of a
+                ' click. When it is Nothing, or no mouse button is down (a keyboard switch), the
                 ' switch goes ahead without raising SelectedIndexChanging.
-                If HotTab IsNot Nothing Then
-                    Dim tabData As New cTabControlEventArgs(HotTab, Me.Controls.IndexOf(HotTab))
+                If HotTab IsNot Nothing AndAlso Control.MouseButtons <> Windows.Forms.MouseButtons.None Then
+                    Dim tabData As New cTabControlEventArgs(HotTab, Me.TabPages.IndexOf(HotTab))
 
                     RaiseEvent SelectedIndexChanging(Me, tabData)
                     ' A disabled target is blocked even when no handler sets Cancel.

@@ -83,10 +83,13 @@ Public Class frmFolderPad
 
         If MessageBox.Show("Are you sure you want to remove: " & folderList.SelectedItem.ToString & "?", "Removing Entry", MessageBoxButtons.YesNo, MessageBoxIcon.Error, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
             ' The path and network entries are removed first, while folderList.SelectedIndex still
-            ' points at the entry being deleted.
+            ' points at the entry being deleted. All three go by index, as tags may repeat. Mono's
+            ' ListBox keeps its top row on a removal and then paints past the end when that row was
+            ' the last, so pathList, one row high, is scrolled back first, as Windows does itself.
+            pathList.TopIndex = 0
             pathList.Items.RemoveAt(folderList.SelectedIndex)
             uncList.Items.RemoveAt(folderList.SelectedIndex)
-            folderList.Items.Remove(folderList.SelectedItem)
+            folderList.Items.RemoveAt(folderList.SelectedIndex)
 
             populateVar()
         End If
@@ -189,7 +192,7 @@ Public Class frmFolderPad
             Call writeFile()
         End If
         Call populateList()
-        If folderList.Items.Count = 1 And folderList.Items(0).ToString = "" Then
+        If folderList.Items.Count = 1 AndAlso folderList.Items(0).ToString = "" Then
             folderList.Items.RemoveAt(0)
             pathList.Items.RemoveAt(0)
             uncList.Items.RemoveAt(0)
@@ -199,8 +202,6 @@ Public Class frmFolderPad
     Private Sub populateList()
         readFile()
 
-        ' An empty line splits into one empty string, so a blank file yields one blank entry,
-        ' which the load handler removes.
         Dim folderArray() As String = Split(pathNames, "|")
         Dim pathArray() As String = Split(pathStrings, "|")
         Dim uncArray() As String = Split(uncStrings, "|")
@@ -208,6 +209,8 @@ Public Class frmFolderPad
         folderList.Items.Clear()
         pathList.Items.Clear()
         uncList.Items.Clear()
+        ' An empty line splits into one empty string, so a blank file (no entries) adds none.
+        If pathStrings = "" Then Exit Sub
 
         ' The loop runs over the path count, so the tag and network-path lines must hold at least
         ' as many "|"-separated fields.
@@ -378,7 +381,7 @@ Public Class frmFolderPad
         ' that entry. IndexFromPoint gives -1 over empty space.
         If e.Button = Windows.Forms.MouseButtons.Right Then
             If Not i < 0 Then
-                folderList.SelectedItem = folderList.Items(i)
+                folderList.SelectedIndex = i
             ElseIf i = -1 Then
                 folderList.ClearSelected()
                 txtPath.Text = ""
@@ -497,7 +500,7 @@ Public Class frmFolderPad
                 ' share path, so "Z:\data" becomes that share plus "\data". Local drives keep
                 ' objReturn as the letter, so the Replace has no effect on them.
                 If sDriveType = "4" Then
-                    If letter = drive("Caption").ToString() Then
+                    If String.Equals(letter, drive("Caption").ToString(), StringComparison.OrdinalIgnoreCase) Then
                         objReturn = drive("ProviderName").ToString()
                         Exit For
                     End If

@@ -34,12 +34,12 @@ Public Class frmSysTray
         ' ensure pad files location exists
         If Not System.IO.Directory.Exists(savePath) Then System.IO.Directory.CreateDirectory(savePath)
         'if old files exist at root, copy if missing in new location
-        If System.IO.File.Exists("C:\pad1.txt") And Not System.IO.File.Exists(savePath & "pad5.txt") Then System.IO.File.Copy("C:\pad1.txt", savePath & "pad1.txt")
-        ' Copies run only while pad5.txt is missing from savePath; pad5 is copied last, so its
-        ' presence marks the pad copy as done and later starts skip it.
-        If System.IO.File.Exists("C:\pad2.txt") And Not System.IO.File.Exists(savePath & "pad5.txt") Then System.IO.File.Copy("C:\pad2.txt", savePath & "pad2.txt")
-        If System.IO.File.Exists("C:\pad3.txt") And Not System.IO.File.Exists(savePath & "pad5.txt") Then System.IO.File.Copy("C:\pad3.txt", savePath & "pad3.txt")
-        If System.IO.File.Exists("C:\pad4.txt") And Not System.IO.File.Exists(savePath & "pad5.txt") Then System.IO.File.Copy("C:\pad4.txt", savePath & "pad4.txt")
+        If System.IO.File.Exists("C:\pad1.txt") And Not System.IO.File.Exists(savePath & "pad1.txt") Then System.IO.File.Copy("C:\pad1.txt", savePath & "pad1.txt")
+        ' Each pad is copied only while its own file is missing from savePath, so a later start
+        ' never copies over it, even when the root held no pad5.txt.
+        If System.IO.File.Exists("C:\pad2.txt") And Not System.IO.File.Exists(savePath & "pad2.txt") Then System.IO.File.Copy("C:\pad2.txt", savePath & "pad2.txt")
+        If System.IO.File.Exists("C:\pad3.txt") And Not System.IO.File.Exists(savePath & "pad3.txt") Then System.IO.File.Copy("C:\pad3.txt", savePath & "pad3.txt")
+        If System.IO.File.Exists("C:\pad4.txt") And Not System.IO.File.Exists(savePath & "pad4.txt") Then System.IO.File.Copy("C:\pad4.txt", savePath & "pad4.txt")
         If System.IO.File.Exists("C:\pad5.txt") And Not System.IO.File.Exists(savePath & "pad5.txt") Then System.IO.File.Copy("C:\pad5.txt", savePath & "pad5.txt")
         ' padfolder.txt acts as its own marker, independent of pad5.txt.
         If System.IO.File.Exists("C:\padfolder.txt") And Not System.IO.File.Exists(savePath & "padfolder.txt") Then System.IO.File.Copy("C:\padfolder.txt", savePath & "padfolder.txt")
@@ -62,9 +62,13 @@ Public Class frmSysTray
                             "Administrator privileges will not be required again in the future", "UAC detected", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             ' The runas verb requests elevation and needs UseShellExecute set to True.
             Dim p As New ProcessStartInfo With {.UseShellExecute = True, .WorkingDirectory = Environment.CurrentDirectory, .FileName = Application.ExecutablePath, .Verb = "runas"}
-            Dim q As Process = Process.Start(p)
+            ' A declined elevation prompt throws; this instance then goes on without elevation.
+            Try
+                Dim q As Process = Process.Start(p)
 
-            Me.Close()
+                Me.Close()
+            Catch ex As System.ComponentModel.Win32Exception
+            End Try
         End Try
 
     End Sub

@@ -81,6 +81,22 @@ Public Class FolderPadTests
         CheckEqual("Alpha=" & folder1 & "=" & folder1 & ";C=/c=uc", Entries(Opened()))
     End Sub
 
+    Public Sub DeleteTakesTheRightClickedEntryOfARepeatedTagAndTheLastLeavesNoBlankEntry()
+        Dim folderPad As frmFolderPad = Opened("Dup|X|Dup", "/a|/x|/b", "ua|ux|ub")
+        Dim third As Rectangle = folderPad.folderList.GetItemRectangle(2)
+        Raise(folderPad.folderList, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, third.X + 2, third.Y + 2, 0))
+        AnswerNextDialog("Yes")
+        folderPad.mnuRemove.PerformClick()
+        CheckEqual("Dup=/a=ua;X=/x=ux", Entries(folderPad))
+        For Each index In New Integer() {1, 0}
+            folderPad.folderList.SelectedIndex = index
+            AnswerNextDialog("Yes")
+            folderPad.mnuRemove.PerformClick()
+        Next
+        CheckEqual("", Entries(folderPad))
+        CheckEqual("", Entries(Opened()))
+    End Sub
+
     Public Sub OpeningAnEntryHandsItsPathToExplorer()
         Dim folderPad As frmFolderPad = Opened("Share", folder1, "//server/share")
         folderPad.folderList.SelectedIndex = 0

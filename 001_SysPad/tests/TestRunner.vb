@@ -9,12 +9,17 @@ Public Module TestRunner
     <STAThread()> _
     Public Sub Main(ByVal args() As String)
         Dim passed, failed As Integer
+        ' Windows Forms hands an exception of an event handler (a Load, a paint) to ThreadException;
+        ' it fails the test that was running.
+        AddHandler Application.ThreadException, Sub(sender, e) uiFailure = e.Exception
         For Each testClass As Type In GetType(TestRunner).Assembly.GetTypes()
             If Not testClass.IsPublic OrElse Not testClass.Name.EndsWith("Tests") Then Continue For
             For Each test As MethodInfo In testClass.GetMethods(BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.DeclaredOnly)
                 If args.Length > 0 AndAlso Not (testClass.Name & "." & test.Name).Contains(args(0)) Then Continue For
                 Try
+                    uiFailure = Nothing
                     test.Invoke(Activator.CreateInstance(testClass), Nothing)
+                    If uiFailure IsNot Nothing Then Throw New TargetInvocationException(uiFailure)
                     passed += 1
                     Console.WriteLine("PASS " & testClass.Name & "." & test.Name)
                 Catch ex As TargetInvocationException
@@ -27,6 +32,8 @@ Public Module TestRunner
         ' Exit at once: Mono's finalizers would reach the display after it has closed.
         Environment.Exit(If(failed = 0, 0, 1))
     End Sub
+
+    Private uiFailure As Exception
 
     ''' <summary>Points savePath, where the program keeps its files, at a new temporary folder.</summary>
     Public Sub UseTemporarySavePath()

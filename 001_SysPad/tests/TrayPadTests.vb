@@ -50,6 +50,31 @@ Public Class TrayPadTests
         My.Settings.traypad_start = "0"
     End Sub
 
+    Public Sub StartCopiesPadsLeftAtTheRootOnlyWhereMissing()
+        ' Pads 1 to 4 left at the drive root by an old version, with no pad 5. Mono takes
+        ' "C:\pad1.txt" under that very name in File.Exists and as C:/pad1.txt in File.Copy.
+        Dim before As String = Environment.CurrentDirectory
+        Environment.CurrentDirectory = savePath
+        Directory.CreateDirectory("C:")
+        For i = 1 To 4
+            File.WriteAllText("C:/pad" & i & ".txt", "old " & i)
+            Diagnostics.Process.Start("cp", "C:/pad" & i & ".txt 'C:\pad" & i & ".txt'").WaitForExit()
+        Next
+        Try
+            Dim tray As New frmSysTray
+            tray.Show()
+            tray.Dispose()
+            CheckEqual("old 2", File.ReadAllText(savePath & "pad2.txt"))
+            File.WriteAllText(savePath & "pad2.txt", "new 2")
+            tray = New frmSysTray
+            tray.Show()
+            tray.Dispose()
+        Finally
+            Environment.CurrentDirectory = before
+        End Try
+        CheckEqual("new 2", File.ReadAllText(savePath & "pad2.txt"))
+    End Sub
+
     Public Sub PadTextSurvivesRestart()
         Dim pad As New frmTrayPad
         pad.Show()
