@@ -1960,12 +1960,13 @@ public sealed class MainForm2 : Form
 	/// <summary>
 	/// Writes three files in order: the project file, the contents file and the index file. Each
 	/// has its own try, so a failure in one is reported and the others are still attempted. The
-	/// path and the clean state are recorded only at the end.
+	/// path is recorded at the end, and the clean state only when all three writes succeeded.
 	/// </summary>
 	void ProjectSave(object sender, EventArgs e)
 	{
 		// get file to save
 		string fPath = string.Empty;
+		bool saved = true;
 		if(GetFilePath() != string.Empty)
 		{
 			fPath = GetFilePath();
@@ -2047,6 +2048,7 @@ public sealed class MainForm2 : Form
 				savePaths(ref node, ref swWriteI);
 			}
 		} catch (System.Exception ex) {
+			saved = false;
 			MessageBox.Show(ex.Message, StringTable.GetString(2107972017),
 			                MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
 			tabControl_Main.SelectTab(StringTable.GetString(2107980589));
@@ -2121,6 +2123,7 @@ public sealed class MainForm2 : Form
 			swWriteC.WriteLine(StringTable.GetString(2107979513));
 			swWriteC.WriteLine(StringTable.GetString(2107979531));
 		} catch (System.Exception ex) {
+			saved = false;
 			MessageBox.Show(ex.Message, StringTable.GetString(2107972017),
 			                MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
 			tabControl_Main.SelectTab(StringTable.GetString(2107980589));
@@ -2165,6 +2168,7 @@ public sealed class MainForm2 : Form
 			swWriteIN.WriteLine(StringTable.GetString(2107979513));
 			swWriteIN.WriteLine(StringTable.GetString(2107979531));
 		} catch (System.Exception ex) {
+			saved = false;
 			MessageBox.Show(ex.Message, StringTable.GetString(2107972017),
 			                MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
 			tabControl_Main.SelectTab(StringTable.GetString(2107980589));
@@ -2183,9 +2187,10 @@ public sealed class MainForm2 : Form
 		}
 		
 		// The chosen path is adopted only after all three writes. This also enables the
-		// project-only controls.
+		// project-only controls. A failed write leaves the project modified.
 		SetFilePath(fPath);
-		setIsProjFileModified(false);
+		if (saved)
+			setIsProjFileModified(false);
 	}
 	
 	/// <summary>
@@ -2355,8 +2360,9 @@ public sealed class MainForm2 : Form
 		if (GetFilePath() == string.Empty)
 			return path;
 		string projectDir = Path.GetDirectoryName(GetFilePath());
-		// This is a plain text prefix test and does not check for a separator after the prefix.
-		if (path.StartsWith(projectDir))
+		// The folder must be followed by a separator, so a sibling folder that starts with the
+		// same name is not taken for it.
+		if (path.StartsWith(projectDir + Path.DirectorySeparatorChar))
 			return path.Substring(projectDir.Length + 1);
 		return path;
 	}
@@ -2367,7 +2373,7 @@ public sealed class MainForm2 : Form
 		if (filePath == string.Empty)
 			return path;
 		string fileDir = Path.GetDirectoryName(filePath);
-		if (path.StartsWith(fileDir))
+		if (path.StartsWith(fileDir + Path.DirectorySeparatorChar))
 			return path.Substring(fileDir.Length + 1);
 		return path;
 	}
@@ -2846,7 +2852,7 @@ public sealed class MainForm2 : Form
 						// throws here. The caller's catch reports it.
 						collected = sr.ReadLine().Trim();
 						match = regex1.Match(collected);
-					} while (match.Groups.Count == 5);
+					} while (match.Success && match.Groups.Count == 5);
 					
 					if (isLocal) {
 						// Once the loop leaves on a non-text entry, that entry must be the local
@@ -3106,7 +3112,8 @@ public sealed class MainForm2 : Form
 	
 	/// <summary>
 	/// Stops the timer and cancels output reading once the compiler has exited. The short sleep
-	/// gives the reader thread time to deliver the last lines before reading is cancelled.
+	/// gives the reader thread time to deliver the last lines before reading is cancelled, and
+	/// those lines are shown here, as no tick follows.
 	/// </summary>
 	private void OnBuildCompleteQuick(object sender, EventArgs e)
 	{
@@ -3114,15 +3121,18 @@ public sealed class MainForm2 : Form
 		System.Threading.Thread.Sleep(77);
 		buildOutputViewTimer.Stop();
 		buildProcess.CancelOutputRead();
+		logForm.outputBox.Text = outputString;
+		logForm.outputBox.Select(outputString.Length, 0);
+		logForm.outputBox.ScrollToCaret();
 	}
 	
 	void buildString(object sender, DataReceivedEventArgs e)
 	{
 		string text = e.Data;
-		// e.Data is null when the stream ends, and appending null adds nothing. An empty line is
-		// kept as a line break. Other lines are appended without a separator.
+		// e.Data is null when the stream ends, and appending null adds nothing. Every line, an
+		// empty one too, ends with a line break.
 		buildCapture.Append(text);
-		if (text == string.Empty)
+		if (text != null)
 			buildCapture.Append(Environment.NewLine);
 		// outputString is volatile, so the timer thread sees each new snapshot. Each snapshot is a
 		// fresh immutable string, so a tick that reads between appends still shows consistent
@@ -3139,8 +3149,8 @@ public sealed class MainForm2 : Form
 		logForm.outputBox.Text = outputString;
 		logForm.outputBox.Select(outputString.Length, 0);
 		logForm.outputBox.ScrollToCaret();
-		// Output still in flight when HasExited turns true is not shown until the next tick. The
-		// completion step below waits briefly before stopping the timer and cancelling the read.
+		// Output still in flight when HasExited turns true is shown by the completion step below,
+		// which waits briefly before stopping the timer and cancelling the read.
 		if (buildProcess.HasExited) {
 			OnBuildCompleteQuick(this, EventArgs.Empty);
 		}
@@ -3168,13 +3178,14 @@ public sealed class MainForm2 : Form
 	
 	void MainForm_FormClosing(object sender, FormClosingEventArgs e)
 	{
-		// Yes saves and lets the form close, No closes without saving, and Cancel keeps the form
-		// open.
+		// Yes saves and lets the form close once the save succeeded, No closes without saving, and
+		// Cancel keeps the form open.
 		if (isProjFileModified()) {
 			DialogResult dialogResult = MessageBox.Show(StringTable.GetString(2107976001), StringTable.GetString(2107978261),
 			                                            MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1);
 			if (dialogResult == DialogResult.Yes) {
 				ProjectSave(this, EventArgs.Empty);
+				e.Cancel = isProjFileModified();
 				return;
 			}
 			if (dialogResult == DialogResult.Cancel)

@@ -116,6 +116,12 @@ public sealed class SplashForm : Form
 		Pen penblue=new Pen(Color.Yellow);
 		g.DrawRectangle(penblue,r);
 
+		// The font, brush and pens are made anew on each paint, so each is released here.
+		font.Dispose();
+		myBrush.Dispose();
+		pen.Dispose();
+		penblue.Dispose();
+
 	
 		// The base handler runs after the custom drawing, so any Paint subscribers draw on top of
 		// it.

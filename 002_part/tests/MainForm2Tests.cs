@@ -1,5 +1,7 @@
 using System;
+using System.Diagnostics;
 using System.Drawing;
+using System.IO;
 using System.Linq;
 using System.Windows.Forms;
 
@@ -107,9 +109,36 @@ public class MainForm2Tests
 		exit.PerformClick();
 		TestRunner.CheckEqual("2107978261", TestRunner.AnsweredDialog);
 		TestRunner.Check(!form.IsDisposed && form.Visible, "still open after Cancel");
+		// Yes with a save that fails (its folder is missing) reports each write and keeps the form open.
+		form.SetFilePath(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"), "project"));
+		form.OnFieldChanged(this, EventArgs.Empty);
+		TestRunner.AnswerNextDialog("Yes");
+		for (int i = 0; i < 3; i++)
+			TestRunner.AnswerNextDialog("OK");
+		exit.PerformClick();
+		TestRunner.Check(!form.IsDisposed && form.Text.EndsWith("2107980217"), "still open and modified after a failed save");
 		TestRunner.AnswerNextDialog("No");
 		exit.PerformClick();
 		TestRunner.Check(form.IsDisposed, "closed after No");
+	}
+
+	public void BuildSavesAndShowsTheCompilerOutputLineByLine()
+	{
+		string folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName;
+		string compiler = Path.Combine(folder, "compiler");
+		File.WriteAllText(compiler, "#!/bin/sh\necho first line\necho second line\n");
+		Process.Start("chmod", "+x " + compiler).WaitForExit();
+		form.SetFilePath(Path.Combine(folder, "project"));
+		Field<TextBox>("compiler_TextBox").Text = compiler;
+		LogForm log = Field<LogForm>("logForm");
+		Field<ToolStripButton>("tbBuild").PerformClick();
+		TestRunner.Check(File.Exists(Path.Combine(folder, "project")), "project saved before the build");
+		for (int i = 0; i < 100 && !log.outputBox.Text.Contains("second"); i++) {
+			Application.DoEvents();
+			System.Threading.Thread.Sleep(50);
+		}
+		TestRunner.CheckEqual("first line" + Environment.NewLine + "second line" + Environment.NewLine, log.outputBox.Text);
+		form.Dispose();
 	}
 
 	public void ChangeCaseRewritesTheSelectedTitles()
