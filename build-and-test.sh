@@ -5,7 +5,7 @@ set -u
 cd "$(dirname "$0")"
 passed=0
 failed=0
-for project in 001_SysPad/tests/SysPad.Tests.vbproj 002_part/tests/Editor.Tests.csproj; do
+for project in SysPad/tests/SysPad.Tests.vbproj Editor/tests/Editor.Tests.csproj; do
   name=$(basename "$project"); name=${name%.*}
   if ! dotnet build "$project" -nologo -v q; then
     echo "FAIL build of $project"; failed=$((failed + 1)); continue

@@ -4,8 +4,8 @@
 set -e
 cd "$(dirname "$0")"
 case "${1:-}" in
-  syspad) project=001_SysPad/src/SysPad.vbproj; exe=001_SysPad/src/bin/Debug/net48/SysPad.exe ;;
-  editor) project=002_part/src/Editor.csproj; exe=002_part/src/bin/Debug/net48/Editor.exe ;;
+  syspad) project=SysPad/src/SysPad.vbproj; exe=SysPad/src/bin/Debug/net48/SysPad.exe ;;
+  editor) project=Editor/src/Editor.csproj; exe=Editor/src/bin/Debug/net48/Editor.exe ;;
   *) echo "usage: ./start.sh syspad|editor" >&2; exit 2 ;;
 esac
 [ -f "$exe" ] || dotnet build "$project" -nologo -v q
