@@ -15,7 +15,7 @@ public sealed class MainForm2 : Form
 	private System.ComponentModel.IContainer components;
 	private StatusStrip statusStrip;
 	private ToolStripContainer toolStripContainer;
-	private SplitPanelHost mainSplit;
+	private SplitContainer mainSplit;
 	private NodeTree treeView_main;
 	private TabControl tabControl_Main;
 	private TabPage tabPage_Node;
@@ -99,7 +99,7 @@ public sealed class MainForm2 : Form
 	private GroupBox generalGroupBox;
 	private GroupBox windowGroupBox;
 	private ToolStripButton tbRun;
-	private SplitPanelHost treeSplit;
+	private SplitContainer treeSplit;
 	private ToolStripMenuItem menu_view;
 	private ToolStripMenuItem menu_showIndex;
 	private NodeTree treeView_index;
@@ -244,8 +244,8 @@ public sealed class MainForm2 : Form
 		mainToolSeparator2 = new ToolStripSeparator();
 		toolStripLabel = new ToolStripLabel();
 		toolStripComboBox = new ToolStripComboBox();
-		mainSplit = new SplitPanelHost();
-		treeSplit = new SplitPanelHost();
+		mainSplit = new SplitContainer();
+		treeSplit = new SplitContainer();
 		treeView_main = new NodeTree();
 		treeView_index = new NodeTree();
 		tabControl_Main = new TabControl();

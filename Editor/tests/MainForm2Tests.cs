@@ -58,7 +58,7 @@ public class MainForm2Tests
 	public void ViewIndexItemHidesAndShowsTheIndexPane()
 	{
 		ToolStripMenuItem showIndex = Field<ToolStripMenuItem>("menu_showIndex");
-		SplitPanelHost treeSplit = Field<SplitPanelHost>("treeSplit");
+		SplitContainer treeSplit = Field<SplitContainer>("treeSplit");
 		showIndex.PerformClick();
 		TestRunner.Check(treeSplit.Panel2Collapsed && !Field<GroupBox>("indexGroupBox").Visible, "index pane hidden");
 		showIndex.PerformClick();
