@@ -3,7 +3,7 @@ using System.Windows.Forms;
 
 partial class FlagSelectionForm
 {
-	private void InitializeForm()
+	private void InitializeComponent()
 	{
 		label1 = new Label();
 		label2 = new Label();

@@ -18,7 +18,7 @@ public sealed partial class FlagSelectionForm : System.Windows.Forms.Form
 		//
 		// Required for Windows Form Designer support
 		//
-		InitializeForm();
+		InitializeComponent();
 
 		// Each item pairs a label with a bit value, and the last argument sets the initial tick.
 		// The first four flags start ticked and the rest start unticked. The lists are separate,

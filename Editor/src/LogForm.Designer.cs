@@ -20,7 +20,7 @@ partial class LogForm
         base.Dispose(disposing);
     }
 
-    private void InitializeForm()
+    private void InitializeComponent()
     {
         outputBox = new System.Windows.Forms.TextBox();
         button1 = new System.Windows.Forms.Button();

@@ -11,7 +11,7 @@ public sealed partial class LogForm : System.Windows.Forms.Form
 		//
 		// Required for Windows Form Designer support
 		//
-		InitializeForm();
+		InitializeComponent();
 	}
 
     protected override void OnClosing(System.ComponentModel.CancelEventArgs e)

@@ -20,7 +20,7 @@ partial class MainForm
         base.Dispose(disposing);
     }
 
-    private void InitializeForm()
+    private void InitializeComponent()
     {
         proxies = new GroupBox();
         IE = new RadioButton();

@@ -20,7 +20,7 @@ public sealed partial class MainForm : System.Windows.Forms.Form
 		//
 		// Required for Windows Form Designer support
 		//
-		InitializeForm();
+		InitializeComponent();
 	}
 
 	private void OK_Click(object sender, System.EventArgs e)
