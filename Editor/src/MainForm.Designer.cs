@@ -22,34 +22,33 @@ partial class MainForm
 
     private void InitializeComponent()
     {
-        proxies = new GroupBox();
-        IE = new RadioButton();
-        MS = new RadioButton();
-        Netscape = new RadioButton();
-        Custom = new RadioButton();
+        caseGroup = new GroupBox();
+        upperButton = new RadioButton();
+        lowerButton = new RadioButton();
+        wordsButton = new RadioButton();
+        firstLetterButton = new RadioButton();
         OK = new Button();
         Cancel = new Button();
-        proxies.SuspendLayout();
+        caseGroup.SuspendLayout();
         SuspendLayout();
-        // IE, MS, Netscape and Custom stand for CaseMode Upper, Lower, Words and FirstLetter.
-        IE.Checked = true;
-        IE.Location = new System.Drawing.Point(12, 20);
-        IE.Size = new System.Drawing.Size(180, 20);
-        IE.Text = "UPPER CASE";
-        MS.Location = new System.Drawing.Point(12, 44);
-        MS.Size = new System.Drawing.Size(180, 20);
-        MS.Text = "lower case";
-        Netscape.Location = new System.Drawing.Point(12, 68);
-        Netscape.Size = new System.Drawing.Size(180, 20);
-        Netscape.Text = "Capital Of Each Word";
-        Custom.Location = new System.Drawing.Point(12, 92);
-        Custom.Size = new System.Drawing.Size(180, 20);
-        Custom.Text = "Capital first letter";
-        // proxies
-        proxies.Controls.AddRange(new Control[] { IE, MS, Netscape, Custom });
-        proxies.Location = new System.Drawing.Point(8, 8);
-        proxies.Size = new System.Drawing.Size(204, 122);
-        proxies.Text = "Change case to";
+        upperButton.Checked = true;
+        upperButton.Location = new System.Drawing.Point(12, 20);
+        upperButton.Size = new System.Drawing.Size(180, 20);
+        upperButton.Text = "UPPER CASE";
+        lowerButton.Location = new System.Drawing.Point(12, 44);
+        lowerButton.Size = new System.Drawing.Size(180, 20);
+        lowerButton.Text = "lower case";
+        wordsButton.Location = new System.Drawing.Point(12, 68);
+        wordsButton.Size = new System.Drawing.Size(180, 20);
+        wordsButton.Text = "Capital Of Each Word";
+        firstLetterButton.Location = new System.Drawing.Point(12, 92);
+        firstLetterButton.Size = new System.Drawing.Size(180, 20);
+        firstLetterButton.Text = "Capital first letter";
+        // caseGroup
+        caseGroup.Controls.AddRange(new Control[] { upperButton, lowerButton, wordsButton, firstLetterButton });
+        caseGroup.Location = new System.Drawing.Point(8, 8);
+        caseGroup.Size = new System.Drawing.Size(204, 122);
+        caseGroup.Text = "Change case to";
         // OK
         OK.DialogResult = DialogResult.OK;
         OK.Location = new System.Drawing.Point(56, 138);
@@ -65,14 +64,14 @@ partial class MainForm
         AcceptButton = OK;
         CancelButton = Cancel;
         ClientSize = new System.Drawing.Size(220, 169);
-        Controls.AddRange(new Control[] { proxies, OK, Cancel });
+        Controls.AddRange(new Control[] { caseGroup, OK, Cancel });
         FormBorderStyle = FormBorderStyle.FixedDialog;
         MaximizeBox = false;
         MinimizeBox = false;
         ShowInTaskbar = false;
         StartPosition = FormStartPosition.CenterParent;
         Text = "Change case";
-        proxies.ResumeLayout(false);
+        caseGroup.ResumeLayout(false);
         ResumeLayout(false);
     }
 }

@@ -3760,22 +3760,22 @@ public sealed class MainForm2 : Form
 		MainForm dialog = new MainForm();
 		DialogResult dialogResult = dialog.ShowDialog();
 		if (dialogResult == DialogResult.OK) {
-			if (dialog.options == CaseMode.Upper) {
+			if (dialog.caseMode == CaseMode.Upper) {
 				foreach (TreeNode node in treeView_main.GetSelectedNodes())
 					node.Text = node.Text.ToUpper();
 				if (!isModified_)
 					setIsProjFileModified(true);
-			} else if (dialog.options == CaseMode.Lower) {
+			} else if (dialog.caseMode == CaseMode.Lower) {
 				foreach (TreeNode node in treeView_main.GetSelectedNodes())
 					node.Text = node.Text.ToLower();
 				if (!isModified_)
 					setIsProjFileModified(true);
-			} else if (dialog.options == CaseMode.Words) {
+			} else if (dialog.caseMode == CaseMode.Words) {
 				foreach (TreeNode node in treeView_main.GetSelectedNodes())
 					node.Text = toTitleCase(node.Text, false);
 				if (!isModified_)
 					setIsProjFileModified(true);
-			} else if (dialog.options == CaseMode.FirstLetter) {
+			} else if (dialog.caseMode == CaseMode.FirstLetter) {
 				foreach (TreeNode node in treeView_main.GetSelectedNodes())
 					node.Text = toTitleCase(node.Text, true);
 				if (!isModified_)

@@ -146,7 +146,7 @@ public class MainForm2Tests
 		NodeTree tree = Field<NodeTree>("treeView_main");
 		TreeNode node = tree.Nodes.Add("the first topic");
 		tree.SetSelectedNode(node);
-		TestRunner.AnswerNextDialog("OK", dialog => TestRunner.Field<RadioButton>(dialog, "Custom").Checked = true);
+		TestRunner.AnswerNextDialog("OK", dialog => TestRunner.Field<RadioButton>(dialog, "firstLetterButton").Checked = true);
 		Field<ToolStripMenuItem>("changeCaseContextItem").PerformClick();
 		TestRunner.CheckEqual("The first topic", node.Text);
 		form.Dispose();
