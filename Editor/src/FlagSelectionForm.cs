@@ -2,10 +2,10 @@ using System.Windows.Forms;
 
 public sealed partial class FlagSelectionForm : System.Windows.Forms.Form
 {
-	private System.Windows.Forms.Label label1;
-	private System.Windows.Forms.Label label2;
-	private System.Windows.Forms.Button button1;
-	private System.Windows.Forms.Button button2;
+	private System.Windows.Forms.Label firstFlagsLabel;
+	private System.Windows.Forms.Label secondFlagsLabel;
+	private System.Windows.Forms.Button defaultsButton;
+	private System.Windows.Forms.Button closeButton;
 	public System.Windows.Forms.CheckedListBox firstFlags;
 	public System.Windows.Forms.CheckedListBox secondFlags;
 
@@ -70,7 +70,7 @@ public sealed partial class FlagSelectionForm : System.Windows.Forms.Form
 			owner.OnFieldChanged(sender, e);
 	}
 
-	private void button2_Click(object sender, System.EventArgs e)
+	private void closeButton_Click(object sender, System.EventArgs e)
 	{
 		Hide();
 	}

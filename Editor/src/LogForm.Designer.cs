@@ -23,8 +23,8 @@ partial class LogForm
     private void InitializeComponent()
     {
         outputBox = new System.Windows.Forms.TextBox();
-        button1 = new System.Windows.Forms.Button();
-        button2 = new System.Windows.Forms.Button();
+        closeButton = new System.Windows.Forms.Button();
+        copyButton = new System.Windows.Forms.Button();
         SuspendLayout();
         // outputBox
         outputBox.Anchor = System.Windows.Forms.AnchorStyles.Top | System.Windows.Forms.AnchorStyles.Bottom | System.Windows.Forms.AnchorStyles.Left | System.Windows.Forms.AnchorStyles.Right;
@@ -33,21 +33,21 @@ partial class LogForm
         outputBox.ReadOnly = true;
         outputBox.ScrollBars = System.Windows.Forms.ScrollBars.Both;
         outputBox.Size = new System.Drawing.Size(576, 320);
-        // button1
-        button1.Anchor = System.Windows.Forms.AnchorStyles.Bottom | System.Windows.Forms.AnchorStyles.Right;
-        button1.Location = new System.Drawing.Point(509, 336);
-        button1.Size = new System.Drawing.Size(75, 23);
-        button1.Text = "Close";
-        button1.Click += new System.EventHandler(button1_Click);
-        // button2
-        button2.Anchor = System.Windows.Forms.AnchorStyles.Bottom | System.Windows.Forms.AnchorStyles.Right;
-        button2.Location = new System.Drawing.Point(428, 336);
-        button2.Size = new System.Drawing.Size(75, 23);
-        button2.Text = "Copy";
-        button2.Click += new System.EventHandler(button2_Click);
+        // closeButton
+        closeButton.Anchor = System.Windows.Forms.AnchorStyles.Bottom | System.Windows.Forms.AnchorStyles.Right;
+        closeButton.Location = new System.Drawing.Point(509, 336);
+        closeButton.Size = new System.Drawing.Size(75, 23);
+        closeButton.Text = "Close";
+        closeButton.Click += new System.EventHandler(closeButton_Click);
+        // copyButton
+        copyButton.Anchor = System.Windows.Forms.AnchorStyles.Bottom | System.Windows.Forms.AnchorStyles.Right;
+        copyButton.Location = new System.Drawing.Point(428, 336);
+        copyButton.Size = new System.Drawing.Size(75, 23);
+        copyButton.Text = "Copy";
+        copyButton.Click += new System.EventHandler(copyButton_Click);
         // LogForm
         ClientSize = new System.Drawing.Size(592, 367);
-        Controls.AddRange(new System.Windows.Forms.Control[] { outputBox, button1, button2 });
+        Controls.AddRange(new System.Windows.Forms.Control[] { outputBox, closeButton, copyButton });
         ShowInTaskbar = false;
         Text = "Build log";
         ResumeLayout(false);

@@ -2,9 +2,9 @@ using System.Windows.Forms;
 
 public sealed partial class LogForm : System.Windows.Forms.Form
 {
-	private System.Windows.Forms.Button button1;
+	private System.Windows.Forms.Button closeButton;
 	public System.Windows.Forms.TextBox outputBox;
-	private System.Windows.Forms.Button button2;
+	private System.Windows.Forms.Button copyButton;
 
 	public LogForm()
 	{
@@ -26,22 +26,22 @@ public sealed partial class LogForm : System.Windows.Forms.Form
 	/// <summary>Both buttons wait while the compiler runs.</summary>
 	public void BeginBuild()
 	{
-		button1.Enabled = false;
-		button2.Enabled = false;
+		closeButton.Enabled = false;
+		copyButton.Enabled = false;
 	}
 
 	public void EndBuild()
 	{
-		button1.Enabled = true;
-		button2.Enabled = true;
+		closeButton.Enabled = true;
+		copyButton.Enabled = true;
 	}
 
-	private void button1_Click(object sender, System.EventArgs e)
+	private void closeButton_Click(object sender, System.EventArgs e)
 	{
 		Hide();
 	}
 
-	private void button2_Click(object sender, System.EventArgs e)
+	private void copyButton_Click(object sender, System.EventArgs e)
 	{
 		Clipboard.SetText(outputBox.Text);
 	}

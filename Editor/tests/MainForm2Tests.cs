@@ -76,7 +76,7 @@ public class MainForm2Tests
 		flags.firstFlags.SetItemChecked(0, false);
 		flags.firstFlags.SetItemChecked(5, true);
 		flags.secondFlags.SetItemChecked(0, false);
-		TestRunner.Field<Button>(flags, "button1").PerformClick();
+		TestRunner.Field<Button>(flags, "defaultsButton").PerformClick();
 		for (int i = 0; i < flags.firstFlags.Items.Count; i++)
 			TestRunner.CheckEqual(i < 4, flags.firstFlags.GetItemChecked(i));
 		for (int i = 0; i < flags.secondFlags.Items.Count; i++)
