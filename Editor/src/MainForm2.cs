@@ -158,8 +158,8 @@ public sealed class MainForm2 : Form
 	private Process buildProcess;
 	private string previewPath = string.Empty;
 	private LogForm logForm = new LogForm();
-	private readonly Color projectNodeFore = Color.FromArgb(255,140,140);	// list colour of a file that is missing
-	private readonly Color projectNodeBack = Color.FromArgb(140,255,140);	// list colour of a file that was found
+	private readonly Color missingFileColour = Color.FromArgb(255,140,140);	// list colour of a file that is missing
+	private readonly Color foundFileColour = Color.FromArgb(140,255,140);	// list colour of a file that was found
 	private volatile string outputString = string.Empty;
 	private System.Windows.Forms.Timer buildOutputViewTimer = new System.Windows.Forms.Timer();
 	private StringBuilder buildCapture = new StringBuilder(10000);
@@ -2458,21 +2458,21 @@ public sealed class MainForm2 : Form
 			// return null, which throws and is reported by the catch.
 			while (sr.ReadLine().Trim() != StringTable.GetString(2107978449)) { }
 			bool filesSectionReached;
-			string strTemp = string.Empty;
-			string tempPath;
+			string optionsText = string.Empty;
+			string line;
 			while(true) {
-				tempPath = sr.ReadLine().Trim();
-				if(tempPath == StringTable.GetString(2107977878)) {
+				line = sr.ReadLine().Trim();
+				if(line == StringTable.GetString(2107977878)) {
 					filesSectionReached = true;
 					break;
 				}
-				if(tempPath == StringTable.GetString(2107979118)) {
+				if(line == StringTable.GetString(2107979118)) {
 					filesSectionReached = false;
 					break;
 				}
 				// The option lines are joined with a separator, so each pattern below can match a
 				// key anywhere in the block regardless of order.
-				strTemp = strTemp + tempPath + StringTable.GetString(2107979134);
+				optionsText = optionsText + line + StringTable.GetString(2107979134);
 			}
 			bool loaded = false;
 			Regex regex;
@@ -2482,54 +2482,54 @@ public sealed class MainForm2 : Form
 			// loaded false and produces the load message; controls already set keep their new
 			// values.
 			regex = new Regex(StringTable.GetString(2107979127), RegexOptions.IgnoreCase);
-			match = regex.Match(strTemp);
+			match = regex.Match(optionsText);
 			if (match.Success && match.Groups.Count > 1) {
 				binaryIndex_CheckBox.Checked = getBooleanFromYesOrNo(match.Groups[1].Value);
 				regex = new Regex(StringTable.GetString(2107979155), RegexOptions.IgnoreCase);
-				match = regex.Match(strTemp);
+				match = regex.Match(optionsText);
 				if (match.Success && match.Groups.Count > 1) {
 					binaryTOC_CheckBox.Checked = getBooleanFromYesOrNo(match.Groups[1].Value);
 					regex = new Regex(StringTable.GetString(2107979213), RegexOptions.IgnoreCase);
-					match = regex.Match(strTemp);
+					match = regex.Match(optionsText);
 					// This key only has to be present; its value is not used.
 					if (match.Success && match.Groups.Count > 1) {
 						regex = new Regex(StringTable.GetString(2107979238), RegexOptions.IgnoreCase);
-						match = regex.Match(strTemp);
+						match = regex.Match(optionsText);
 						if (match.Success && match.Groups.Count > 1) {
 							primaryFileBox.Text = match.Groups[1].Value;
 							regex = new Regex(StringTable.GetString(2107976192), RegexOptions.IgnoreCase);
-							match = regex.Match(strTemp);
+							match = regex.Match(optionsText);
 							if (match.Success && match.Groups.Count > 1) {
 								contents_TextBox.Text = match.Groups[1].Value;
 								regex = new Regex(StringTable.GetString(2107976250), RegexOptions.IgnoreCase);
-								match = regex.Match(strTemp);
+								match = regex.Match(optionsText);
 								if (match.Success && match.Groups.Count > 1) {
 									defaultTopic_TextBox.Text = match.Groups[1].Value;
 									regex = new Regex(StringTable.GetString(2107976276), RegexOptions.IgnoreCase);
-									match = regex.Match(strTemp);
+									match = regex.Match(optionsText);
 									if (match.Success && match.Groups.Count > 1) {
 										compileOption2_CheckBox.Checked = getBooleanFromYesOrNo(match.Groups[1].Value);
 										regex = new Regex(StringTable.GetString(2107976330), RegexOptions.IgnoreCase);
-										match = regex.Match(strTemp);
+										match = regex.Match(optionsText);
 										if (match.Success && match.Groups.Count > 1) {
 											index_TextBox.Text = match.Groups[1].Value;
 											
 											// language
 											regex = new Regex(StringTable.GetString(2107976361), RegexOptions.IgnoreCase);
-											match = regex.Match(strTemp);
+											match = regex.Match(optionsText);
 											bool languageRead = true;
 											// With more than two groups the language name is
 											// matched against the first word of each list entry.
 											// If nothing matches, the previous selection stays.
 											if (match.Success && match.Groups.Count > 2) {
 												string language = match.Groups[1].Value.Trim();
-												char[] cArray1 = new char[] { ' ' , ','};
-												int x1 = language_ComboBox.Items.Count;
-												for(int i1 = 0; i1 < x1; i1++) {
-													string[] strList = ((string) language_ComboBox.Items[i1]).Split(cArray1);
+												char[] separators = new char[] { ' ' , ','};
+												int count = language_ComboBox.Items.Count;
+												for(int i = 0; i < count; i++) {
+													string[] strList = ((string) language_ComboBox.Items[i]).Split(separators);
 													if(strList.Length > 0 && strList[0] == language)
 													{
-														language_ComboBox.SelectedIndex = i1;
+														language_ComboBox.SelectedIndex = i;
 														break;
 													}
 												}
@@ -2541,17 +2541,17 @@ public sealed class MainForm2 : Form
 											
 											if (languageRead) {
 												regex = new Regex(StringTable.GetString(2107976414), RegexOptions.IgnoreCase);
-												match = regex.Match(strTemp);
+												match = regex.Match(optionsText);
 												if (match.Success && match.Groups.Count > 1) {
 													title_TextBox.Text = match.Groups[1].Value;
 													regex = new Regex(StringTable.GetString(2107976419), RegexOptions.IgnoreCase);
-													match = regex.Match(strTemp);
+													match = regex.Match(optionsText);
 													if (match.Success && match.Groups.Count > 1) {
 														compileOption1_CheckBox.Checked = getBooleanFromYesOrNo(match.Groups[1].Value);
 														
 														// font
 														regex = new Regex(StringTable.GetString(2107976451), RegexOptions.IgnoreCase);
-														match = regex.Match(strTemp);
+														match = regex.Match(optionsText);
 														bool fontRead = true;
 														// Group 2 and group 3 make up the font text. Group 4
 														// is matched against the first word of each charset
@@ -2559,13 +2559,13 @@ public sealed class MainForm2 : Form
 														if (match.Success && match.Groups.Count > 4) {
 															font_TextBox.Text = match.Groups[2].Value + StringTable.GetString(2107979752) + match.Groups[3].Value;
 															string charset = match.Groups[4].Value.Trim();
-															char[] cArray2 = new char[] { ' ' , ','};
-															int x2 = charset_ComboBox.Items.Count;
-															for(int i2 = 0; i2 < x2; i2++) {
-																string[] strList = ((string) charset_ComboBox.Items[i2]).Split(cArray2);
+															char[] separators = new char[] { ' ' , ','};
+															int count = charset_ComboBox.Items.Count;
+															for(int i = 0; i < count; i++) {
+																string[] strList = ((string) charset_ComboBox.Items[i]).Split(separators);
 																if(strList.Length > 0 && strList[0] == charset)
 																{
-																	charset_ComboBox.SelectedIndex = i2;
+																	charset_ComboBox.SelectedIndex = i;
 																	break;
 																}
 															}
@@ -2578,11 +2578,11 @@ public sealed class MainForm2 : Form
 														
 														if (fontRead) {
 															regex = new Regex(StringTable.GetString(2107976497), RegexOptions.IgnoreCase);
-															match = regex.Match(strTemp);
+															match = regex.Match(optionsText);
 															if (match.Success && match.Groups.Count > 1) {
 																compileOption3_CheckBox.Checked = getBooleanFromYesOrNo(match.Groups[1].Value);
 																regex = new Regex(StringTable.GetString(2107976555), RegexOptions.IgnoreCase);
-																match = regex.Match(strTemp);
+																match = regex.Match(optionsText);
 																if (match.Success && match.Groups.Count > 1) {
 																	logFile_TextBox.Text = match.Groups[1].Value;
 																	
@@ -2593,24 +2593,24 @@ public sealed class MainForm2 : Form
 																		while(sr.ReadLine().Trim() != StringTable.GetString(2107977878)) { }
 																	}
 																	// add in files to the list
-																	while((strTemp = sr.ReadLine()) != null) {
-																		strTemp = strTemp.Trim();
+																	while((line = sr.ReadLine()) != null) {
+																		line = line.Trim();
 																		int itemsCount = children_ListView.Items.Count;
 																		ListView.ListViewItemCollection items = children_ListView.Items;
 																		bool itemExists = false;
-																		for(int i1 = 0; i1 < itemsCount; i1++) {
-																			if(items[i1].SubItems[1].Text == strTemp) {
+																		for(int i = 0; i < itemsCount; i++) {
+																			if(items[i].SubItems[1].Text == line) {
 																				itemExists = true;
 																				break;
 																			}
 																		}
 																		if (!itemExists) {
-																			string correctedPath = Path.Combine(Path.GetDirectoryName(path_), strTemp);
-																			ListViewItem item = new ListViewItem(new string[] { Path.GetFileName(strTemp), correctedPath });
+																			string correctedPath = Path.Combine(Path.GetDirectoryName(path_), line);
+																			ListViewItem item = new ListViewItem(new string[] { Path.GetFileName(line), correctedPath });
 																			if (File.Exists(correctedPath))
-																				item.BackColor = projectNodeBack;
+																				item.BackColor = foundFileColour;
 																			else
-																				item.BackColor = projectNodeFore;
+																				item.BackColor = missingFileColour;
 																			children_ListView.Items.Add(item);
 																		}
 																	}
@@ -2677,13 +2677,13 @@ public sealed class MainForm2 : Form
 			bool loaded = false;
 			string collected = string.Empty;
 			while(true) {
-				string tString = sr.ReadLine();
+				string line = sr.ReadLine();
 				// The line is appended before the null check, so the collected text at end of
 				// stream has a trailing separator.
-				collected = collected + tString + StringTable.GetString(2107979134);
-				if(tString == null)
+				collected = collected + line + StringTable.GetString(2107979134);
+				if(line == null)
 					break;
-				if(tString.Trim() != StringTable.GetString(2107979497))
+				if(line.Trim() != StringTable.GetString(2107979497))
 					continue;
 				
 				// window settings
@@ -2732,10 +2732,10 @@ public sealed class MainForm2 : Form
 				}
 				
 				while(true) {
-					string tsb = sr.ReadLine();
-					if(tsb == null)
+					string nextLine = sr.ReadLine();
+					if(nextLine == null)
 						break;
-					if(tsb.Trim() != StringTable.GetString(2107979591))
+					if(nextLine.Trim() != StringTable.GetString(2107979591))
 						continue;
 					loaded = readSitemapNodes(sr, treeView_main);
 					break;
@@ -2773,17 +2773,17 @@ public sealed class MainForm2 : Form
 			sr = new StreamReader(fs, Encoding.Default);
 			bool loaded = false;
 			while(true) {
-				string tString = sr.ReadLine();
-				if(tString == null)
+				string line = sr.ReadLine();
+				if(line == null)
 					break;
-				if(tString.Trim() != StringTable.GetString(2107979497))
+				if(line.Trim() != StringTable.GetString(2107979497))
 					continue;
 				
 				while(true) {
-					string tsb = sr.ReadLine();
-					if(tsb == null)
+					string nextLine = sr.ReadLine();
+					if(nextLine == null)
 						break;
-					if(tsb.Trim() != StringTable.GetString(2107979591))
+					if(nextLine.Trim() != StringTable.GetString(2107979591))
 						continue;
 					loaded = readSitemapNodes(sr, treeView_index);
 					break;
@@ -2820,17 +2820,17 @@ public sealed class MainForm2 : Form
 		// treeNode is the node that new entries are added under. lastNode is the most recently
 		// added entry, which becomes the parent when a nested group opens.
 		TreeNode lastNode = startNode;
-		Regex regex1 = new Regex(StringTable.GetString(2107975903), RegexOptions.IgnoreCase | RegexOptions.Compiled);
+		Regex entryRegex = new Regex(StringTable.GetString(2107975903), RegexOptions.IgnoreCase | RegexOptions.Compiled);
 		string collected;
 		while((collected = sr.ReadLine()) != null) {
 			collected = collected.Trim();
-			Match match = regex1.Match(collected);
-			int x = match.Groups.Count;
+			Match match = entryRegex.Match(collected);
+			int groupCount = match.Groups.Count;
 			// Only a match with exactly five groups is treated as an entry line. Other matching
 			// lines are ignored.
-			if (match.Success && x > 0)
+			if (match.Success && groupCount > 0)
 			{
-				if (x == 5)
+				if (groupCount == 5)
 				{
 					TreeNode node = new TreeNode();
 					bool isLocal = false;
@@ -2851,7 +2851,7 @@ public sealed class MainForm2 : Form
 						// ReadLine returns null at end of stream, so a list that ends mid-entry
 						// throws here. The caller's catch reports it.
 						collected = sr.ReadLine().Trim();
-						match = regex1.Match(collected);
+						match = entryRegex.Match(collected);
 					} while (match.Success && match.Groups.Count == 5);
 					
 					if (isLocal) {
@@ -2865,13 +2865,13 @@ public sealed class MainForm2 : Form
 						// normal background. Rows still coloured afterwards are files that the
 						// tree does not reference.
 						ListView.ListViewItemCollection items = children_ListView.Items;
-						for (int i1 = 0, count = items.Count; i1 < count; i1++) {
+						for (int i = 0, count = items.Count; i < count; i++) {
 							// Rows may hold either the stored relative path or the full path
 							// joined to the project directory, so both forms are compared.
-							string sTest = Path.Combine(Path.GetDirectoryName(GetFilePath()), localPath);
-							if ((items[i1].SubItems[1].Text == localPath)
-							    || (items[i1].SubItems[1].Text == sTest)) {
-								items[i1].BackColor = children_ListView.BackColor;
+							string fullPath = Path.Combine(Path.GetDirectoryName(GetFilePath()), localPath);
+							if ((items[i].SubItems[1].Text == localPath)
+							    || (items[i].SubItems[1].Text == fullPath)) {
+								items[i].BackColor = children_ListView.BackColor;
 								break;
 							}
 						}
@@ -3287,7 +3287,7 @@ public sealed class MainForm2 : Form
 			if (inTree)
 				item.BackColor = children_ListView.BackColor;
 			else
-				item.BackColor = projectNodeBack;
+				item.BackColor = foundFileColour;
 			children_ListView.Items.Add(item);
 		}
 		return isNew;
@@ -3839,10 +3839,10 @@ public sealed class MainForm2 : Form
 	
 	void indexTree_AfterSelect(object sender, TreeViewEventArgs e)
 	{
-		ShowLeftNodeDetails();
+		ShowIndexNodeDetails();
 	}
 	
-	protected void ShowLeftNodeDetails()
+	protected void ShowIndexNodeDetails()
 	{
 		TreeNode node = treeView_index.LastSelectedNode();
 		if (node == null)
