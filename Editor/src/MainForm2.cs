@@ -1665,7 +1665,7 @@ public sealed class MainForm2 : Form
 	{
 		// The title shows the version, then the file name only when a project is open, then a
 		// modified marker only when that project has changes.
-		this.Text = StringTable.GetString(2107973172) + this.ProductVersion.ToString() + ((mainFilePath_ == string.Empty) ? string.Empty : StringTable.GetString(2107980195) + Path.GetFileName(mainFilePath_))
+		this.Text = StringTable.GetString(2107973172) + this.ProductVersion + ((mainFilePath_ == string.Empty) ? string.Empty : StringTable.GetString(2107980195) + Path.GetFileName(mainFilePath_))
 			+ ((mainFilePath_ != string.Empty) && isModified_ ? StringTable.GetString(2107980217) : string.Empty);
 	}		
 	#endregion
@@ -1934,9 +1934,9 @@ public sealed class MainForm2 : Form
 	private void projectClose()
 	{
 		treeView_main.GetSelectedNodes().Clear();
-		((NodeTreeBase)treeView_main).SetSelectedNode(null);
+		treeView_main.SetSelectedNode(null);
 		treeView_index.GetSelectedNodes().Clear();
-		((NodeTreeBase)treeView_index).SetSelectedNode(null);
+		treeView_index.SetSelectedNode(null);
 		SetFilePath(string.Empty);
 		previewPath = string.Empty;
 		treeView_main.Nodes.Clear();
@@ -1951,7 +1951,7 @@ public sealed class MainForm2 : Form
 		nodeExtra_TextBox.Text = string.Empty;
 		
 		// Blanks the preview. previewPath is reset above, so the next preview always reloads.
-		if (webBrowserQKView.Document != (HtmlDocument)null)
+		if (webBrowserQKView.Document != null)
 			webBrowserQKView.Document.OpenNew(true);
 	}
 	#endregion
@@ -2404,7 +2404,7 @@ public sealed class MainForm2 : Form
 		// Throws on text that is not hexadecimal. Callers reach this inside the try of
 		// loadContentsTreeView, so a bad value ends the contents load with a message.
 		int colour = System.Convert.ToInt32(valueHex, 16);
-		return Color.FromArgb((colour & 255), ((colour & 65280) >> 8), ((colour & 16711680) >> 16));
+		return Color.FromArgb((colour & 0xFF), ((colour & 0xFF00) >> 8), ((colour & 0xFF0000) >> 16));
 	}
 	
 	/// <summary>
@@ -2697,7 +2697,7 @@ public sealed class MainForm2 : Form
 					CheckedListBox.ObjectCollection items = flagForm.firstFlags.Items;
 					for (int i = 0, count = items.Count; i < count; i++) {
 						// An item is checked when any of its bits are set in the stored value.
-						flagForm.firstFlags.SetItemChecked(i, ((long)((FlagItem)items[i]).GetFlag() & flags) != 0L);
+						flagForm.firstFlags.SetItemChecked(i, (((FlagItem)items[i]).GetFlag() & flags) != 0);
 					}
 				}
 				regex = new Regex(StringTable.GetString(2107975694), RegexOptions.IgnoreCase);
@@ -2706,7 +2706,7 @@ public sealed class MainForm2 : Form
 					int flags = Convert.ToInt32(match.Groups[1].Value, 16);
 					CheckedListBox.ObjectCollection items = flagForm.secondFlags.Items;
 					for (int i = 0, count = items.Count; i < count; i++) {
-						flagForm.secondFlags.SetItemChecked(i, ((long)((FlagItem)items[i]).GetFlag() & flags) != 0L);
+						flagForm.secondFlags.SetItemChecked(i, (((FlagItem)items[i]).GetFlag() & flags) != 0);
 					}
 				}
 				regex = new Regex(StringTable.GetString(2107975735), RegexOptions.IgnoreCase);
@@ -3318,12 +3318,11 @@ public sealed class MainForm2 : Form
 				if (charInt == -1)
 					break;
 				
-				// Character 60 is '<' and 62 is '>'. Text inside a tag is gathered separately and
-				// compared once the tag ends.
-				if (charInt == 60) {
+				// Text inside a tag is gathered separately and compared once the tag ends.
+				if (charInt == '<') {
 					insideHTMLTag = true;
 					sbRead2.Length = 0;
-				}else if (charInt == 62) {
+				}else if (charInt == '>') {
 					insideHTMLTag = false;
 					// The closing tag is the prefix string followed by the tag name.
 					if (sbRead2.ToString().Trim().ToUpper() == StringTable.GetString(2107975994) + toTest) {
@@ -3535,10 +3534,10 @@ public sealed class MainForm2 : Form
 					charInt = sr.Read();
 					if (charInt == -1)
 						break;
-					if (charInt == 60) {
+					if (charInt == '<') {
 						insideHTMLTag = true;
 						tagText.Length = 0;
-					} else if (charInt == 62) {
+					} else if (charInt == '>') {
 						insideHTMLTag = false;
 						string[] parts = tagText.ToString().Trim().ToUpper().Split(new char[] { ' ' });
 						string tagName = parts.Length > 0 ? parts[0] : string.Empty;
@@ -3681,10 +3680,10 @@ public sealed class MainForm2 : Form
 					charInt = sr.Read();
 					if (charInt == -1)
 						break;
-					if (charInt == 60) {
+					if (charInt == '<') {
 						insideHTMLTag = true;
 						tagText.Length = 0;
-					} else if (charInt == 62) {
+					} else if (charInt == '>') {
 						insideHTMLTag = false;
 						string[] parts = tagText.ToString().Trim().ToUpper().Split(new char[] { ' ' });
 						string tagName = parts.Length > 0 ? parts[0] : string.Empty;

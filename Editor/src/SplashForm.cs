@@ -14,9 +14,8 @@ public sealed class SplashForm : Form
 		ShowInTaskbar=false;
 		FormBorderStyle=FormBorderStyle.FixedSingle;
 
-		// The value is 0.8 as stored in a float, so the black panel lets the background show
-		// through.
-		Opacity=0.800000011920929; // Semitrasparent
+		// At 0.8 the black panel lets the background show through.
+		Opacity=0.8f; // Semitrasparent
 
 		TopMost=true;
 
