@@ -22,9 +22,9 @@ Public Class cTabControl
 
     Public HotTab As TabPage = Nothing
 
-    Private Const TCN_FIRST As Integer = -550&
+    Private Const TCN_FIRST As Integer = -550
     Private Const TCN_SELCHANGING As Integer = (TCN_FIRST - 2)
-    Private Const WM_USER As Integer = &H400s
+    Private Const WM_USER As Integer = &H400
     Private Const WM_NOTIFY As Integer = &H4E
     Private Const WM_REFLECT As Integer = WM_USER + &H1C00
 

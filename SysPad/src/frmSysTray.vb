@@ -25,9 +25,8 @@ Public Class frmSysTray
     Private Sub frmSysTray_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         ' The folder window starts hidden, so the first right-click shows it.
         FolderPad.Visible = False
-        Dim traypad_start_int = My.Settings.traypad_start
         ' The notepad opens at startup only when the stored setting is 1; the default is 0.
-        If traypad_start_int = 1 Then
+        If My.Settings.traypad_start = 1 Then
             NotePad_State()
         End If
         Me.Hide()
@@ -56,7 +55,7 @@ Public Class frmSysTray
         Catch UnauthorizedAccessException As UnauthorizedAccessException
             ' Deleting at the drive root can be refused without elevation, after the copies are
             ' already made.
-            Dim msg = MessageBox.Show("It seems you may have UAC enabled." & vbCrLf & _
+            MessageBox.Show("It seems you may have UAC enabled." & vbCrLf & _
                             "In an attempt to comply with Windows Security standards, SysPad data files for this user have been moved to your AppData folder." & vbCrLf & _
                             "This program needs to restart with UAC elvation once to complete this process." & vbCrLf & _
                             "Administrator privileges will not be required again in the future", "UAC detected", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -64,7 +63,7 @@ Public Class frmSysTray
             Dim p As New ProcessStartInfo With {.UseShellExecute = True, .WorkingDirectory = Environment.CurrentDirectory, .FileName = Application.ExecutablePath, .Verb = "runas"}
             ' A declined elevation prompt throws; this instance then goes on without elevation.
             Try
-                Dim q As Process = Process.Start(p)
+                Process.Start(p)
 
                 Me.Close()
             Catch ex As System.ComponentModel.Win32Exception
